@@ -50,7 +50,7 @@ Public Class MainForm
 				' file.
 				objWriter.Close()
 				System.IO.File.Copy(hostsPath & "\hosts.prilarex", hostsPath & "\hosts", True)
-				MessageBox.Show("HOSTS file was reset successfully!" & Chr(13) & Chr(10) & "A copy of older HOSTS file has been saved as:" & Chr(13) & Chr(10) &  hostsPath & "\hosts.old", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
+				MessageBox.Show("HOSTS file was reset successfully!" & vbCrLf & "A copy of older HOSTS file has been saved as:" & vbCrLf &  hostsPath & "\hosts.old", "Success", MessageBoxButtons.OK, MessageBoxIcon.Information)
 			End If
 		Catch ex As Exception
 			' Any failure along the way, such as access denied, ends up here and shows the full
