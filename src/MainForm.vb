@@ -14,10 +14,7 @@ Public Class MainForm
 	End Sub
 	Sub Button1Click(sender As Object, e As EventArgs)
 		Try
-			 Dim DR As DialogResult
-				  DR = MessageBox.Show("Are you sure", "Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question)
-
-			If DR = DialogResult.Yes Then
+			If MessageBox.Show("Are you sure", "Confirmation", MessageBoxButtons.YesNo, MessageBoxIcon.Question) = DialogResult.Yes Then
 				Dim hostsPath As String = Environment.GetFolderPath(Environment.SpecialFolder.System) & "\Drivers\Etc"
 				' Overwrites any earlier hosts.old, so only the most recent previous hosts file is
 				' kept. If hosts is missing, this throws and nothing is written.
