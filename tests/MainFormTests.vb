@@ -29,10 +29,9 @@ Public Class MainFormTests
 				Dim timer As New Timer With {.Interval = 50}
 				AddHandler timer.Tick,
 					Sub()
-						For Each open As Form In Application.OpenForms
-							If handled.Contains(open) Then Continue For
-							handled.Add(open)
-							Dim form As Form = open
+						For Each form As Form In Application.OpenForms
+							If handled.Contains(form) Then Continue For
+							handled.Add(form)
 							If TypeOf form Is MainForm Then
 								windowIcon = form.Icon
 								shown.Add(form.Text & ": " & String.Join(", ", form.Controls.Cast(Of Control).Select(Function(c) c.Text)))
